@@ -193,6 +193,20 @@ Public Class datahelper
 
     End Sub
 
+    ''' <summary>
+    ''' Runs a statement against Access in which each ? takes the next of values as a parameter.
+    ''' Unlike the overload above, a failure is thrown to the caller.
+    ''' </summary>
+    Sub ExecuteNonQuery(ByVal connstr As String, ByVal sql As String, ByVal values() As Object)
+        Using conn As New System.Data.OleDb.OleDbConnection(connstr), cmd As New System.Data.OleDb.OleDbCommand(sql, conn)
+            For Each value As Object In values
+                cmd.Parameters.AddWithValue("?", value)
+            Next
+            conn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
     Function GetConnectionString() As String
         ' Values are inserted unquoted, so none of them may contain ';'.
         Select Case enumLoginInfo.DatabaseType

@@ -582,7 +582,7 @@ Module mdlMain
     ''' </summary>
     Public Function ConvertDateREV(ByVal value As Date) As String
         Try
-            Return Format(Year(value), "0000") + Format(Month(value), "00") + Format(Day(value), "00")
+            Return Format(Year(value), "0000") + Format(Month(value), "00") + Format(DateAndTime.Day(value), "00")
         Catch ex As Exception
             LogError(Nothing, ex, True)
 

@@ -85,6 +85,10 @@ Public Class TCPrintHelper
         Unknown = 0
         Portrait = 1
         Landscape = 2
+        ''' <summary>
+        ''' Letter paper, printed portrait.
+        ''' </summary>
+        Letter = 1
     End Enum
 
     ''' <summary>
