@@ -17,6 +17,8 @@ Public Module Harness
         PlaceSchema()
         data = New datahelper With {.LoginInfo = GetDataLogin()}
         VerifyDatabase()
+        ' The program's start makes the shared folder of its logs.
+        Directory.CreateDirectory(CommonDataPath)
         WorkingOffline = False
         ' Nothing listens here: the tag server and the state service are out of reach.
         aetws.Url = "http://127.0.0.1:9/Service.asmx"
