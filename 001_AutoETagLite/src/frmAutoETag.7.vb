@@ -42,9 +42,9 @@ Partial Public Class frmAutoETag
     End Function
 
     ''' <summary>
-    ''' Asks the state service for the customer (by CustomerNumber when given, else by the licence
-    ''' searched for, or the FEID number for a company) and the vehicle searched for, and fills
-    ''' frame 1 from the reply.
+    ''' Asks the state service for the customer (by CustomerNumber when given, else by the licence or,
+    ''' for a company, the FEID number searched for) and the vehicle searched for, and fills frame 1
+    ''' from the reply.
     ''' </summary>
     Private Function IssueQuery(ByVal CustomerNumber As String) As Boolean
         Cursor = Cursors.AppStarting
@@ -54,7 +54,7 @@ Partial Public Class frmAutoETag
             If CustomerNumber <> "" Then
                 strSending &= "|CUST_NUM=" & CustomerNumber
             ElseIf optCompany.Checked Then
-                strSending &= "|FEID_NUM=" & txtDLNumber.Text.Trim
+                strSending &= "|FEID_NUM=" & txtDLSearch.Text
             Else
                 strSending &= "|DRIVER_LIC_NUM=" & txtDLSearch.Text
             End If
@@ -66,8 +66,8 @@ Partial Public Class frmAutoETag
                 txtCustomerNumber.Text = .Fields("CUST_NUM").Value
                 CustomerFound = txtCustomerNumber.Text <> ""
                 If optCompany.Checked Then
-                    If .Fields("FEID_NUM").Value <> "" Then txtDLNumber.Text = .Fields("FEID_NUM").Value
-                    txtLast.Text = .Fields("COMPANY_NAME").Value
+                    txtDLNumber.Text = If(.Fields("FEID_NUM").Value <> "", .Fields("FEID_NUM").Value, txtDLSearch.Text)
+                    txtFirst.Text = .Fields("COMPANY_NAME").Value
                 Else
                     txtDLNumber.Text = If(.Fields("DRIVER_LIC_NUM").Value <> "", .Fields("DRIVER_LIC_NUM").Value, txtDLSearch.Text)
                     txtFirst.Text = .Fields("FIRST_NAME").Value
@@ -132,7 +132,7 @@ Partial Public Class frmAutoETag
 
             strSending = "|LAYOUT_VERSION=1.0|DLR_LOG_NUM=" & strDlrLogNumber & "|CUST_NUM=" & txtCustomerNumber.Text
             If optCompany.Checked Then
-                strSending &= "|FEID_NUM=" & txtDLNumber.Text & "|COMPANY_NAME=" & txtLast.Text.Trim
+                strSending &= "|FEID_NUM=" & txtDLNumber.Text & "|COMPANY_NAME=" & txtFirst.Text.Trim
             Else
                 strSending &= "|DRIVER_LIC_NUM=" & txtDLNumber.Text & "|FIRST_NAME=" & txtFirst.Text.Trim & "|MIDDLE_NAME=" & txtMiddle.Text.Trim &
                               "|LAST_NAME=" & txtLast.Text.Trim & "|NAME_SFX=" & GetSuffixCode(cboSuffix.Text) & "|SEX=" & GetSexCode(cboSex.Text) &
@@ -185,7 +185,7 @@ Partial Public Class frmAutoETag
                     WorkingOffline = True
                 End Try
                 intTagType = If(cboType.Text = "MOTORCYCLE", PlateType.MotorCycle, PlateType.Regular)
-                lblTagIssued.Text = "Tag Number: " & .Fields("LIC_PLT_NUM").Value & "   Expires: " & expires
+                lblTagIssued.Text = .Fields("LIC_PLT_NUM").Value
             End With
             Return True
         Catch ex As Exception
