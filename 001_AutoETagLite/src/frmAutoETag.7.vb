@@ -196,6 +196,87 @@ Partial Public Class frmAutoETag
         End Try
     End Function
 
+    Private Sub chkTransfer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTransfer.CheckedChanged
+        Try
+            If chkTransfer.Checked = True Then
+                lblTagNo.Visible = True
+                txtTagNo.Visible = True
+                chkPrintPaperTag.Checked = False
+            ElseIf chkRegisterOnly.Checked = False Then
+                lblTagNo.Visible = False
+                txtTagNo.Visible = False
+            End If
+        Catch ex As Exception
+            LogError(Me, ex, True)
+        End Try
+    End Sub
+
+    Private Sub chkPrintPaperTag_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPrintPaperTag.CheckedChanged
+        Try
+            If chkPrintPaperTag.Checked = True Then
+                chkRegisterOnly.Checked = False
+                chkTransfer.Checked = False
+            End If
+        Catch ex As Exception
+            LogError(Me, ex, True)
+        End Try
+    End Sub
+
+    Private Sub mnuPrintOrderForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrintOrderForm.Click
+        Try
+            LaunchBrowser("https://secure.tagorders.example/tagorder.asp?an=" & AcctNo)
+        Catch ex As Exception
+            LogError(Me, ex, True)
+        End Try
+    End Sub
+
+    Private Sub mnuMakePayment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMakePayment.Click, btnOrderNow.Click, btnOrderNow2.Click
+        Try
+            Dim payment As New frmMakePayment
+            payment.ShowDialog(Me)
+        Catch ex As Exception
+            LogError(Me, ex, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Switches the report library's debug mode, which logs each report run to the files in its
+    ''' log folder.
+    ''' </summary>
+    Private Sub mnuAppDebug_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAppDebug.Click
+        Try
+            Dim tcp As New TCPrint.TCPrintHelper
+            tcp.ToggleDebugMode(Not tcp.GetDebugMode())
+            mnuAppDebug.Checked = tcp.GetDebugMode()
+            MessageBox.Show("Application debugging is now " & If(tcp.GetDebugMode(), "ON", "OFF") & "." & vbNewLine & "The logs are kept in " & tcp.GetLogLocation(), "Application Debug", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            LogError(Me, ex, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Brings in a schema and data file of the kind dbschema.ini is: VerifyDatabase adds its tables
+    ''' and fields and runs its commands, and the drop-downs are filled again.
+    ''' </summary>
+    Private Sub mnuImportData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImportData.Click
+        Try
+            Dim open As New OpenFileDialog
+            open.Title = "Import Data"
+            open.Filter = "Schema and data files (*.ini)|*.ini|All Files (*.*)|*.*"
+            If open.ShowDialog(Me) = DialogResult.OK Then
+                IO.File.Copy(open.FileName, IO.Path.Combine(ApplicationPath, "dbschema.ini"), True)
+                VerifyDatabase()
+                For Each combo As ComboBox In New ComboBox() {cboMake, cboColor, cboType, cboBody, cboState, cboCounty, cboInsuranceCompany, cboInsuranceType}
+                    combo.Items.Clear()
+                Next
+                PopulateDropDown()
+                MessageBox.Show("The data has been imported.", "Import Data", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        Catch ex As Exception
+            LogError(Me, ex, True)
+        End Try
+    End Sub
+
 End Class
 
 ''' <summary>

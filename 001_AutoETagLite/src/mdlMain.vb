@@ -53,7 +53,7 @@ Module mdlMain
     ''' A shared folder under ProgramData, named after the product, that holds the error and tag
     ''' logs.
     ''' </summary>
-    Public CommonDataPath As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Contoso Tagworks\" + Application.ProductName)
+    Public CommonDataPath As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Contoso Tagworks", Application.ProductName)
 
     Public TempPath As String = System.IO.Path.Combine(CommonDataPath, "Temp")
     ''' <summary>

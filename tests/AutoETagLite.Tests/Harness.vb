@@ -33,6 +33,15 @@ Public Module Harness
         data.ExecuteNonQuery(data.GetConnectionString, "INSERT INTO Setup (URL, AccountID, [Password], PIN, LicenseNo) VALUES (?, 'dealer1', 'secret', '1234', ?)", {url, license})
     End Sub
 
+    Public Iterator Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        For Each c As Control In parent.Controls
+            Yield c
+            For Each inner As Control In AllControls(c)
+                Yield inner
+            Next
+        Next
+    End Function
+
     ''' <summary>Calls one of the form's own private methods.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)

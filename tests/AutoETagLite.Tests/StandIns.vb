@@ -14,11 +14,12 @@ Public Class StandIns
     Public ReadOnly Spool As String = Path.Combine(DataFolder, "spool")
     Private ReadOnly _process As Process
 
-    Public Sub New()
+    ''' <summary>On the given port, else a free one.</summary>
+    Public Sub New(Optional ByVal onPort As Integer = 0)
         Directory.CreateDirectory(Spool)
         Environment.SetEnvironmentVariable("CRYSTAL_SPOOL", Spool)
         File.Copy(Path.Combine(Folder, "standin-data.txt"), Path.Combine(DataFolder, "standin-data.txt"))
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        Dim probe As New TcpListener(IPAddress.Loopback, onPort)
         probe.Start()
         Port = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
@@ -78,17 +79,9 @@ Public Class StandIns
 
     ''' <summary>Runs work, answering Yes, OK or Print to each dialog it opens.</summary>
     Public Shared Function Answering(ByVal work As Action) As List(Of String)
-        Return ClosingDialogs(work, Sub(f) Buttons(f).FirstOrDefault(Function(b) {"Yes", "OK", "Print"}.Contains(b.Text.Replace("&", "")))?.PerformClick())
+        Return ClosingDialogs(work, Sub(f) AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) {"Yes", "OK", "Print"}.Contains(b.Text.Replace("&", "")))?.PerformClick())
     End Function
 
-    Private Shared Iterator Function Buttons(ByVal parent As Control) As IEnumerable(Of Button)
-        For Each c As Control In parent.Controls
-            If TypeOf c Is Button Then Yield CType(c, Button)
-            For Each b As Button In Buttons(c)
-                Yield b
-            Next
-        Next
-    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not _process.HasExited Then _process.Kill()
