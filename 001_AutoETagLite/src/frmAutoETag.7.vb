@@ -20,6 +20,13 @@ Partial Public Class frmAutoETag
     End Function
 
     ''' <summary>
+    ''' strSending with the PIN hidden, as it is logged and kept.
+    ''' </summary>
+    Private Function MaskedSending() As String
+        Return Replace(strSending, "PIN=" & strPIN, "PIN=****")
+    End Function
+
+    ''' <summary>
     ''' Sends strSending with the action code, keeps the reply in strReceiving and APIDataSet, and
     ''' tells whether the service answered OK. Any other answer is logged and shown as a FRVIS
     ''' error, with the friendly text from knownerrors.ini where it has one.
@@ -35,8 +42,8 @@ Partial Public Class frmAutoETag
         Dim known As FRVISError = GetKnownFRVISError(message)
         Dim shown As String = ParseError(message, outputData)
         If known.FriendlyError <> "" Then shown = known.FriendlyError & vbNewLine & vbNewLine & known.FriendlyHelp
-        SendStatusCode(StatusCodes.FRVISError, strSending, strReceiving)
-        LogError(Me, New Exception("FRVIS ERROR: " & ParseFRVISError(message, outputData)), Replace(strSending, "PIN=" & strPIN, "PIN=****"), strReceiving, False)
+        SendStatusCode(StatusCodes.FRVISError, MaskedSending(), strReceiving)
+        LogError(Me, New Exception("FRVIS ERROR: " & ParseFRVISError(message, outputData)), MaskedSending(), strReceiving, False)
         MessageBox.Show("An error occured while running the query." & vbNewLine & "The error returned was: " & vbNewLine & vbNewLine & shown & vbNewLine & vbNewLine & "Please call Dealer Support for help with this error at (555) 010-0199", "A FRVIS Error Occurred (v" & Application.ProductVersion.ToString & ")", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Return False
     End Function
@@ -102,7 +109,7 @@ Partial Public Class frmAutoETag
             End With
             Return True
         Catch ex As Exception
-            LogError(Me, ex, Replace(strSending, "PIN=" & strPIN, "PIN=****"), strReceiving, True)
+            LogError(Me, ex, MaskedSending(), strReceiving, True)
             Return False
         Finally
             Cursor = Cursors.Default
@@ -169,8 +176,7 @@ Partial Public Class frmAutoETag
                 data.ExecuteNonQuery(cs, "INSERT INTO Vehicle (VIN, Make, Type, Color, vYear, Body, NetWeight, GVW, Length, BHP, CC) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
                                      {txtVINNumber.Text.Trim.ToUpper, cboMake.Text, cboType.Text, cboColor.Text, txtYear.Text.Trim, cboBody.Text, txtNetWeight.Text.Trim,
                                       txtGVW.Text.Trim, txtLength.Text.Trim, txtHP.Text.Trim, txtCM.Text.Trim})
-                Dim masked As String = Replace(strSending, "PIN=" & strPIN, "PIN=****")
-                data.ExecuteNonQuery(cs, "INSERT INTO RawData (TransactionNo, DataSent, DataReceived) VALUES (?, ?, ?)", {strTransactionNo, masked, strReceiving})
+                data.ExecuteNonQuery(cs, "INSERT INTO RawData (TransactionNo, DataSent, DataReceived) VALUES (?, ?, ?)", {strTransactionNo, MaskedSending(), strReceiving})
                 data.ExecuteNonQuery(cs, "INSERT INTO NewRequests (TransactionNo, TransactionType) VALUES (?, ?)", {strTransactionNo, CInt(tagType)})
                 Try
                     WriteLogEntry("Issued " & tagType.ToString & " tag " & .Fields("LIC_PLT_NUM").Value & " to " & customerName & " for VIN " & txtVINNumber.Text.Trim.ToUpper & ", transaction " & strTransactionNo)
@@ -178,7 +184,7 @@ Partial Public Class frmAutoETag
                     LogError(Nothing, ex, False)
                 End Try
                 Try
-                    WriteServerLogEntry(Me, APIDataSet, tagType, masked, strReceiving)
+                    WriteServerLogEntry(Me, APIDataSet, tagType, MaskedSending(), strReceiving)
                     data.ExecuteNonQuery(cs, "DELETE FROM NewRequests WHERE TransactionNo = ?", {strTransactionNo})
                 Catch ex As Exception
                     ' The tag server is out of reach: UpdateServer resends the entry later.
@@ -189,7 +195,7 @@ Partial Public Class frmAutoETag
             End With
             Return True
         Catch ex As Exception
-            LogError(Me, ex, Replace(strSending, "PIN=" & strPIN, "PIN=****"), strReceiving, True)
+            LogError(Me, ex, MaskedSending(), strReceiving, True)
             Return False
         Finally
             Cursor = Cursors.Default
