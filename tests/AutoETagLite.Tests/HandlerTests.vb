@@ -180,12 +180,15 @@ Public Class HandlerTests
         Dim update As String = Path.Combine(Path.GetTempPath(), "update-" & Guid.NewGuid().ToString("N") & ".exe")
         File.Copy(Path.Combine(Folder, "UpdatePayload.exe"), update)
         Dim program As Process = Process.Start(New ProcessStartInfo("mono", "AutoETagLite.exe") With {.WorkingDirectory = Folder, .UseShellExecute = False})
-        Thread.Sleep(3000)
-        Process.Start(New ProcessStartInfo("mono", "AppKiller.exe """ & update & """") With {.WorkingDirectory = Folder, .UseShellExecute = False})
-        Thread.Sleep(3000)
-        Assert.False(File.Exists(update & ".started"))
-        program.Kill()
-        program.WaitForExit()
+        Try
+            Thread.Sleep(3000)
+            Process.Start(New ProcessStartInfo("mono", "AppKiller.exe """ & update & """") With {.WorkingDirectory = Folder, .UseShellExecute = False})
+            Thread.Sleep(3000)
+            Assert.False(File.Exists(update & ".started"))
+        Finally
+            program.Kill()
+            program.WaitForExit()
+        End Try
         Assert.True(WaitFor(update & ".started"))
         File.Delete(update)
         File.Delete(update & ".started")
