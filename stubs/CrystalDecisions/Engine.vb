@@ -57,7 +57,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
                         t.LogOnInfo.ReportName = IO.Path.GetFileName(filename)
                         If parts.Length > 1 Then
                             For Each f As String In parts(1).Split(","c)
-                                t.Fields.Add(New FieldDefinition With {.Name = f.Trim(), .TableName = t.Name})
+                                t.Fields.Add(New FieldDefinition With {.Name = f.Trim()})
                             Next
                         End If
                         Database.Tables.Add(t)
@@ -159,7 +159,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
     Public Class FieldDefinition
         Public Property Name As String
-        Public Property TableName As String
     End Class
 
     Public Class ReportDefinition
