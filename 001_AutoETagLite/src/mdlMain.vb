@@ -1560,7 +1560,8 @@ Module mdlMain
         Try
             Dim p As Process = New Process
 
-            p = Process.Start(url)
+            ' Mono opens no URL through Process.Start(url): off Windows xdg-open hands it to the browser.
+            p = If(Environment.OSVersion.Platform = PlatformID.Win32NT, Process.Start(url), Process.Start("xdg-open", url))
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

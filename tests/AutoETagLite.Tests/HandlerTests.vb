@@ -29,8 +29,18 @@ Public Class HandlerTests
                 ClosingDialogs(order, Sub(f) opened.Add(f.GetType().Name))
                 Assert.Equal({"frmMakePayment"}, opened)
             Next
-            ' No browser is installed here: the attempt to open the order page ends in a message.
-            Assert.Single(ClosingDialogs(Sub() main.mnuPrintOrderForm.PerformClick()))
+            ' xdg-open hands the order page to the browser that BROWSER names: here a script that records it.
+            Dim browser As String = Path.Combine(services.DataFolder, "browser.sh"), page As String = browser & ".url"
+            File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > ""$0.tmp"" && mv ""$0.tmp"" """ & page & """" & vbLf)
+            Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+            Environment.SetEnvironmentVariable("BROWSER", browser)
+            Try
+                Assert.Empty(ClosingDialogs(Sub() main.mnuPrintOrderForm.PerformClick()))
+                Assert.True(WaitFor(page))
+            Finally
+                Environment.SetEnvironmentVariable("BROWSER", Nothing)
+            End Try
+            Assert.Equal("https://secure.tagorders.example/tagorder.asp?an=dealer1", File.ReadAllText(page).Trim())
             main.Close()
         End Using
     End Sub
