@@ -64,8 +64,8 @@ Public Class datahelper
         If enumLoginInfo.DatabaseType = eDataBaseType.MSACCESS Or enumLoginInfo.DatabaseType = eDataBaseType.ACCESS2K7 Then
             conn = New System.Data.OleDb.OleDbConnection(strconn)
         Else
-            conn = New System.Data.SqlClient.SqlConnection(strconn)
             strconn += ";pooling=false"
+            conn = New System.Data.SqlClient.SqlConnection(strconn)
         End If
 
         Try
@@ -77,8 +77,8 @@ Public Class datahelper
         Catch ex As Exception
             If conn.State = ConnectionState.Open Then
                 conn.Close()
-                conn.Dispose()
             End If
+            conn.Dispose()
             Return False
         End Try
 
@@ -137,6 +137,8 @@ Public Class datahelper
             ' load rows 20 to 29 into the table named SourceTable.
             da.Fill(ds, StartRecord, MaxRecords, SourceTable)
             da.Dispose()
+            conn.Close()
+            conn.Dispose()
 
             Return ds
 
@@ -189,13 +191,14 @@ Public Class datahelper
                 conn.dispose()
             End If
 
+            Throw
         End Try
 
     End Sub
 
     ''' <summary>
     ''' Runs a statement against Access in which each ? takes the next of values as a parameter.
-    ''' Unlike the overload above, a failure is thrown to the caller.
+    ''' As with the overload above, a failure is thrown to the caller.
     ''' </summary>
     Sub ExecuteNonQuery(ByVal connstr As String, ByVal sql As String, ByVal values() As Object)
         Using conn As New System.Data.OleDb.OleDbConnection(connstr), cmd As New System.Data.OleDb.OleDbCommand(sql, conn)

@@ -202,10 +202,10 @@ Partial Public Class frmAutoETag
                         End If
                     End If
                 Else
-                    If txtDLNumber.Text <> "" Then
-                        If txtDLNumber.Text.Length > 9 Then
+                    If txtDLSearch.Text <> "" Then
+                        If txtDLSearch.Text.Length > 9 Then
                             MessageBox.Show("The FEID number for a company MUST NOT exceed 9 characters.", "Invalid FEID Number", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            txtDLNumber.Focus()
+                            txtDLSearch.Focus()
                             Return False
                         End If
                     End If

@@ -30,7 +30,7 @@ Partial Public Class frmAutoETag
             For Each ctl In Me.g2.Controls
 
                 If TypeOf ctl Is TextBox Then
-                    ctl.Text.Trim()
+                    ctl.Text = ctl.Text.Trim()
                     ' A non-empty Tag marks a required text box, and its first character sets when
                     ' it is required. "+" applies only to individuals, "-" only when no customer
                     ' was found, and "=" only when this is not a transfer and the type is AUTO,
@@ -454,9 +454,8 @@ Partial Public Class frmAutoETag
                     Dim strTransNo As String = dsNewRequests.Tables(0).Rows(e)("NewRequests.TransactionNo")
                     Dim intType As Integer = dsNewRequests.Tables(0).Rows(e)("TransactionType")
                     Dim strDataSend As String = dsNewRequests.Tables(0).Rows(e)("DataSent")
-                    ' CStr on a DBNull DataReceived throws, and the empty catch then silently
-                    ' skips every remaining row.
-                    Dim objDataReceived As Object = dsNewRequests.Tables(0).Rows(e)("DataReceived")
+                    ' A DBNull DataReceived is sent as an empty text.
+                    Dim objDataReceived As Object = dsNewRequests.Tables(0).Rows(e)("DataReceived").ToString
 
                     If dsNewRequests.Tables(0).Rows(e)("TransactionType") = 0 Then
                         intType = 0
@@ -485,7 +484,8 @@ Partial Public Class frmAutoETag
 
             End If
 
-        Catch
+        Catch ex As Exception
+            LogError(Nothing, ex, False)
         End Try
 
     End Sub

@@ -62,9 +62,10 @@ Partial Public Class frmAutoETag
 
                             'Save to file
                             strDest = IO.Path.Combine(CommonDataPath, IO.Path.GetFileName(strDL))
-                            streamNew = New FileStream(strDest, FileMode.OpenOrCreate, FileAccess.Write)
+                            streamNew = New FileStream(strDest, FileMode.Create, FileAccess.Write)
                             streamNew.Write(objB, 0, offset)
                             objStream.Close()
+                            objWResp.Close()
                             streamNew.Close()
 
                             'Tell the webservice about it

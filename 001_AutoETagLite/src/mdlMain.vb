@@ -652,8 +652,11 @@ Module mdlMain
 
         ds.LoginInfo = GetDataLogin()
         ' This rewrite runs on every call, before the INI file is checked, so it runs even when
-        ' there is no schema file.
+        ' there is no schema file. At the first start there is no NewRequests table yet, and its
+        ' failure is passed over.
+        On Error Resume Next
         ds.ExecuteNonQuery(ds.GetConnectionString, "UPDATE NewRequests SET TransactionType = 2 WHERE TransactionType = 3")
+        On Error GoTo 0
 
         Dim fields As String
         Dim parts() As String
@@ -1336,6 +1339,7 @@ Module mdlMain
                         result.DataReceived = strReceived
 
                         aetws.LogTagEntry(AccountID, LoginName, MachineName, result)
+                        Return True
                     End With
                 End If
             End If
@@ -1684,6 +1688,7 @@ Module mdlMain
             TCp1.Printer = tcpprinterinformation
             TCp1.IgnoreDoNotPrint = True
             TCp1.PrintReport(False, p1, v1)
+            Return True
 
         Catch ex As System.Exception
             ex.HelpLink = "Report Name -- Receipt.rpt"

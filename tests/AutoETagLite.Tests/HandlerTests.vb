@@ -173,7 +173,7 @@ Public Class HandlerTests
         Using services As New StandIns()
             File.Copy(Path.Combine(Folder, "UpdatePayload.exe"), Path.Combine(services.DataFolder, "AutoETagLite-update.exe"))
             Dim downloaded As String = Path.Combine(CommonDataPath, "AutoETagLite-update.exe")
-            File.Delete(downloaded)
+            File.WriteAllBytes(downloaded, New Byte(100000) {})
             File.Delete(downloaded & ".started")
             Using main As frmAutoETag = services.MainWindow()
                 main.Close()

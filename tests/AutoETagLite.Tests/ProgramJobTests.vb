@@ -15,7 +15,26 @@ Public Class ProgramJobTests
         Dim errlog As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Contoso Tagworks", "AutoETagLite", "errlog.txt")
         Dim errorsBefore As Long = If(File.Exists(errlog), New FileInfo(errlog).Length, 0)
 
-        Dim program As Process = Process.Start(New ProcessStartInfo("mono", "AutoETagLite.exe") With {.WorkingDirectory = Folder, .UseShellExecute = False})
+        RunTheProgram("")
+
+        Dim setup As DataRow = Rows("SELECT * FROM Setup")(0)
+        Assert.Equal("VI/1234567/1", setup("LicenseNo"))
+        Assert.Equal("dealer1", setup("AccountID"))
+        Assert.True(setup.Table.Columns.Contains("DURL") And setup.Table.Columns.Contains("CreditCardInfo"))
+        Assert.Equal("CHEVROLET", Rows("SELECT MakeValue FROM Makes WHERE MakeCode = 'CHEV'")(0)(0))
+        Assert.Equal(errorsBefore, If(File.Exists(errlog), New FileInfo(errlog).Length, 0))
+        ' The CREATE of a table that is there fails, and the failure reaches the caller.
+        Assert.ThrowsAny(Of Exception)(Sub() data.ExecuteNonQuery(data.GetConnectionString, "CREATE TABLE Setup ([UID] AUTOINCREMENT)"))
+
+        ' A command line that is not type,state,DL,VIN still lets the start build the database.
+        File.Delete(DatabaseFile)
+        PlaceSchema()
+        RunTheProgram("0,FL")
+        Assert.Equal("CHEVROLET", Rows("SELECT MakeValue FROM Makes WHERE MakeCode = 'CHEV'")(0)(0))
+    End Sub
+
+    Private Shared Sub RunTheProgram(ByVal arguments As String)
+        Dim program As Process = Process.Start(New ProcessStartInfo("mono", ("AutoETagLite.exe " & arguments).Trim()) With {.WorkingDirectory = Folder, .UseShellExecute = False})
         Try
             Dim deadline As Date = Now.AddSeconds(60)
             While File.Exists(Path.Combine(Folder, "dbschema.ini")) AndAlso Now < deadline
@@ -27,13 +46,6 @@ Public Class ProgramJobTests
             If Not program.HasExited Then program.Kill()
             program.WaitForExit()
         End Try
-
-        Dim setup As DataRow = Rows("SELECT * FROM Setup")(0)
-        Assert.Equal("VI/1234567/1", setup("LicenseNo"))
-        Assert.Equal("dealer1", setup("AccountID"))
-        Assert.True(setup.Table.Columns.Contains("DURL") And setup.Table.Columns.Contains("CreditCardInfo"))
-        Assert.Equal("CHEVROLET", Rows("SELECT MakeValue FROM Makes WHERE MakeCode = 'CHEV'")(0)(0))
-        Assert.Equal(errorsBefore, If(File.Exists(errlog), New FileInfo(errlog).Length, 0))
     End Sub
 
     <Fact>

@@ -31,20 +31,25 @@ Partial Class MyApplication
 
             If Not args = "" Then
 
-                Dim splitArgs() As String = New String() {}
-                splitArgs = args.Split(New Char() {","c})
+                Try
+                    Dim splitArgs() As String = New String() {}
+                    splitArgs = args.Split(New Char() {","c})
 
-                preType = CInt(splitArgs(0).Trim())
-                preST = splitArgs(1).Trim()
-                preDL = splitArgs(2).Trim()
-                preVIN = splitArgs(3).Trim()
+                    preType = CInt(splitArgs(0).Trim())
+                    preST = splitArgs(1).Trim()
+                    preDL = splitArgs(2).Trim()
+                    preVIN = splitArgs(3).Trim()
 
-                ' Insurance company and policy number are read only when at least six
-                ' comma-separated fields are given.
-                If splitArgs.GetUpperBound(0) >= 5 Then
-                    preInsComp = splitArgs(4).Trim()
-                    preInsPolNo = splitArgs(5).Trim()
-                End If
+                    ' Insurance company and policy number are read only when at least six
+                    ' comma-separated fields are given.
+                    If splitArgs.GetUpperBound(0) >= 5 Then
+                        preInsComp = splitArgs(4).Trim()
+                        preInsPolNo = splitArgs(5).Trim()
+                    End If
+                Catch ex As Exception
+                    ' A command line that is not type,state,DL,VIN is logged and the start goes on.
+                    LogError(Nothing, ex, True)
+                End Try
             End If
 
             Debug.Print("Start: " & Date.Now.ToString)
