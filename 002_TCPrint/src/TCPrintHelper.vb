@@ -308,7 +308,9 @@ Public Class TCPrintHelper
 
             ' This is the formula saved in the report file. The SelectionFormula property is
             ' not merged in here.
-            Return rd.RecordSelectionFormula
+            Dim returnValue As String = rd.RecordSelectionFormula
+            rd.Close()
+            Return returnValue
 
         Catch exp As Exception
             If Not IsNothing(rd) Then
@@ -355,6 +357,7 @@ Public Class TCPrintHelper
                 returnValue(i) = rd.ParameterFields.Item(i).Name
             Next
 
+            rd.Close()
             DebugPrint("GetParameterFields()", _startTime, Now())
             Return returnValue
 
@@ -489,7 +492,7 @@ Public Class TCPrintHelper
                 'Loop through all the tables and set the connectionInfo
                 'First we get the loginfo object of the table
                 For i = 0 To rd.Database.Tables.Count - 1
-                    Dim tli As TableLogOnInfo = rd.Database.Tables(0).LogOnInfo
+                    Dim tli As TableLogOnInfo = rd.Database.Tables(i).LogOnInfo
                     'We set the connectioninfo object of the logoninfo object = to our
                     'new connectioninfo object
                     tli.ConnectionInfo = ci
@@ -674,10 +677,12 @@ Public Class TCPrintHelper
                         Dim myPrompt As New PromptingBox
                         Dim myResult As Object = myPrompt.ShowPrompt(ParaPrompt, "Enter Value", returnType, ParaPromptDefault)
                         ' A Nothing result means the prompt gave no value. The call then
-                        ' returns without preview, printing or a debug entry.
+                        ' closes the report and returns without preview, printing or a debug
+                        ' entry.
                         If Not IsNothing(myResult) Then
                             rd.SetParameterValue(ParaName, myResult)
                         Else
+                            rd.Close()
                             Exit Sub
                         End If
                     End If
@@ -821,28 +826,49 @@ Public Class TCPrintHelper
 
             'The following line sets the login info (User name and passowrd) 
             'for the crystal report 
-            For i = 0 To rd.Database.Tables.Count - 1
-                Dim tli As TableLogOnInfo = rd.Database.Tables(i).LogOnInfo
+            If enumLoginInfo.UseDSN Then
+                ' As in PrintReport, the DSN named by ServerName carries the connection.
+                Dim ci As ConnectionInfo = New ConnectionInfo()
+                Dim da As DbConnectionAttributes = New DbConnectionAttributes()
+                da.Collection.Set("DSN", enumLoginInfo.ServerName)
+                da.Collection.Set("UseDSNProperties", "True")
+                ci.Attributes.Collection.Set("Database DLL", "Crdb_odbc.Dll")
+                ci.Attributes.Collection.Set("QE_DatabaseName", enumLoginInfo.DatabaseName)
+                ci.Attributes.Collection.Set("QE_DatabaseType", "ODBC(RDO)")
+                ci.Attributes.Collection.Set("QE_LogonProperties", da)
+                ci.Attributes.Collection.Set("QE_ServerDescription", enumLoginInfo.DatabaseName)
+                ci.Attributes.Collection.Set("QE_SQLDB", True)
+                ci.Attributes.Collection.Set("SSO Enabled", False)
+                ci.LogonProperties = da.Collection
+                For i = 0 To rd.Database.Tables.Count - 1
+                    Dim tli As TableLogOnInfo = rd.Database.Tables(i).LogOnInfo
+                    tli.ConnectionInfo = ci
+                    rd.Database.Tables(i).ApplyLogOnInfo(tli)
+                Next
+            Else
+                For i = 0 To rd.Database.Tables.Count - 1
+                    Dim tli As TableLogOnInfo = rd.Database.Tables(i).LogOnInfo
 
-                tli.ReportName = rd.Database.Tables(i).LogOnInfo.ReportName
+                    tli.ReportName = rd.Database.Tables(i).LogOnInfo.ReportName
 
-                tli.ConnectionInfo.ServerName = enumLoginInfo.ServerName
-                tli.ConnectionInfo.DatabaseName = enumLoginInfo.DatabaseName
-                tli.ConnectionInfo.UserID = enumLoginInfo.UserName
-                tli.ConnectionInfo.Password = enumLoginInfo.Password
-                If enumLoginInfo.UseTrusted Then
-                    tli.ConnectionInfo.IntegratedSecurity = enumLoginInfo.UseTrusted
-                Else
-                    If enumLoginInfo.DatabaseType = eDataBaseType.ACCESS2K7 Or enumLoginInfo.DatabaseType = eDataBaseType.MSACCESS Then
-                        tli.ConnectionInfo.DatabaseName = "" 'Server name and filename the same
+                    tli.ConnectionInfo.ServerName = enumLoginInfo.ServerName
+                    tli.ConnectionInfo.DatabaseName = enumLoginInfo.DatabaseName
+                    tli.ConnectionInfo.UserID = enumLoginInfo.UserName
+                    tli.ConnectionInfo.Password = enumLoginInfo.Password
+                    If enumLoginInfo.UseTrusted Then
+                        tli.ConnectionInfo.IntegratedSecurity = enumLoginInfo.UseTrusted
                     Else
+                        If enumLoginInfo.DatabaseType = eDataBaseType.ACCESS2K7 Or enumLoginInfo.DatabaseType = eDataBaseType.MSACCESS Then
+                            tli.ConnectionInfo.DatabaseName = "" 'Server name and filename the same
+                        Else
+                        End If
+
                     End If
 
-                End If
+                    rd.Database.Tables(i).ApplyLogOnInfo(tli)
 
-                rd.Database.Tables(i).ApplyLogOnInfo(tli)
-
-            Next
+                Next
+            End If
 
             If Not IsNothing(Params) Then
                 For i = 0 To Params.Length - 1
@@ -989,10 +1015,11 @@ Public Class TCPrintHelper
                         Dim myPrompt As New PromptingBox
                         Dim myResult As Object = myPrompt.ShowPrompt(ParaPrompt, "Enter Value", returnType, ParaPromptDefault)
                         ' A Nothing result means the prompt gave no value. The call then
-                        ' returns without export or a debug entry.
+                        ' closes the report and returns without export or a debug entry.
                         If Not IsNothing(myResult) Then
                             rd.SetParameterValue(ParaName, myResult)
                         Else
+                            rd.Close()
                             Exit Sub
                         End If
                     End If
@@ -1017,7 +1044,7 @@ Public Class TCPrintHelper
                 ' file name, extension included.
                 rd.ExportToDisk(ExportType, Path.Combine(ExportPath, ExportFileName))
             End If
-
+            rd.Close()
 
             DebugPrint("ExportReport()", _startTime, Now())
 
@@ -1061,10 +1088,9 @@ Public Class TCPrintHelper
     End Function
 
     Private Function GetReportFieldFromStringName(cr1 As ReportDocument, strFieldName As String) As CrystalDecisions.CrystalReports.Engine.FieldDefinition
-        ' _startTime is one shared field, and this lookup resets it. Any duration logged later
-        ' in the calling method is measured from the last lookup, not from the start of that
-        ' method.
-        _startTime = Now()
+        ' The lookup is timed on its own, so the shared _startTime of the calling method is
+        ' left as it is.
+        Dim startTime As Date = Now()
         Try
             Dim subF = 0
             Dim subT = 0
@@ -1074,13 +1100,13 @@ Public Class TCPrintHelper
                     ' Field names are compared exactly across all tables, and the first table
                     ' and field that match are returned.
                     If cr1.Database.Tables(subT).Fields(subF).Name = strFieldName Then
-                        DebugPrint("GetReportFieldFromStringName()", _startTime, Now())
+                        DebugPrint("GetReportFieldFromStringName()", startTime, Now())
                         Return cr1.Database.Tables(subT).Fields(subF)
                     End If
                 Next
             Next
         Catch ex As Exception
-            DebugPrint("GetReportFieldFromStringName()", _startTime, Now(), ex.ToString())
+            DebugPrint("GetReportFieldFromStringName()", startTime, Now(), ex.ToString())
         End Try
         Return Nothing
     End Function
@@ -1196,6 +1222,7 @@ Public Class TCPrintHelper
             myKey = RootKey.OpenSubKey(SubKey, False)
             Dim keyValue As Object
             keyValue = myKey.GetValue(KeyName)
+            myKey.Close()
 
             Return keyValue
         Catch ex As Exception

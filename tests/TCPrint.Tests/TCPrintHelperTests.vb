@@ -67,6 +67,11 @@ Public Class TCPrintHelperTests
         Assert.Contains("Selection: {Results.Void} = False AND ({Results.DateIssued} > #2026-01-01#)", text)
         Assert.Contains("Parameter Dealer: Bay Motors", text)
         Assert.Empty(files.Jobs())
+
+        ' Through a DSN, the DSN's name is no server name.
+        h.ReportLoginInfo = New TCPrintHelper.LoginInfo With {.ServerName = "TagsDSN", .UseDSN = True}
+        h.ExportReport(False, {"Dealer"}, {"Bay Motors"})
+        Assert.Contains("Logon Results: server , database , user " & vbLf, File.ReadAllText(Path.Combine(files.Folder, "Sales.pdf")))
     End Sub
 
     <Fact>
