@@ -204,6 +204,7 @@ Public Class ServiceJobTests
             Assert.True(WorkingOffline)
             Dim transaction As String = CStr(Rows("SELECT TransactionNo FROM NewRequests")(0)(0))
             Assert.DoesNotContain("LogTagEntry", services.Log())
+            ' A pending row without a stored reply is resent all the same.
             data.ExecuteNonQuery(data.GetConnectionString, "UPDATE RawData SET DataReceived = NULL")
 
             aetws.Url = services.TagServerUrl
