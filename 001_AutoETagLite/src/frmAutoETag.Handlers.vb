@@ -174,7 +174,7 @@ Partial Public Class frmAutoETag
         End Try
     End Sub
 
-    Private Sub mnuVoidTag_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewTags.Click
+    Private Sub mnuViewTags_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuViewTags.Click
         Try
             Dim void As New frmPlates
             void.ShowDialog(Me)
@@ -396,9 +396,9 @@ Partial Public Class frmAutoETag
                 If prompt = MsgBoxResult.No Then
                     Exit Sub 'Exit without trying to do anything at all; do not pass go, etc.
                 Else
-                    Dim strTemp As String = InputBox("Enter VIN number now", "AutoETag Lite")
-                    If strTemp = "" Then Exit Sub 'do not pass go, etc.
-                    txtVINSearch.Text = strTemp
+                    Dim strVIN As String = InputBox("Enter VIN number now", "AutoETag Lite")
+                    If strVIN = "" Then Exit Sub 'do not pass go, etc.
+                    txtVINSearch.Text = strVIN
                 End If
             End If
             Dim strName As String = InputBox("Enter all or part of the company's name to look for:", "Find Company")
@@ -406,10 +406,10 @@ Partial Public Class frmAutoETag
                 SendStatusCode(StatusCodes.SearchByCompanyName)
 
                 optCompany.Checked = True
-                Dim strFEID As String = FindCompany(False, strName)
-                If strFEID <> "" Then
+                Dim strCustNo As String = FindCompany(False, strName)
+                If strCustNo <> "" Then
                     ClearAll(False)
-                    If IssueQuery(strFEID) Then
+                    If IssueQuery(strCustNo) Then
                         intFrame += 1
                         SetNewFrame()
                         If chkRegisterOnly.Checked = True Or chkTransfer.Checked = True Then
@@ -441,9 +441,9 @@ Partial Public Class frmAutoETag
                 If prompt = MsgBoxResult.No Then
                     Exit Sub 'Exit without trying to do anything at all; do not pass go, etc.
                 Else
-                    Dim strTemp As String = InputBox("Enter VIN number now", "AutoETag Lite")
-                    If strTemp = "" Then Exit Sub 'do not pass go, etc.
-                    txtVINSearch.Text = strTemp
+                    Dim strVIN As String = InputBox("Enter VIN number now", "AutoETag Lite")
+                    If strVIN = "" Then Exit Sub 'do not pass go, etc.
+                    txtVINSearch.Text = strVIN
                 End If
             End If
             Dim frm As New frmFindCustomer
@@ -451,10 +451,10 @@ Partial Public Class frmAutoETag
             If frm.DialogResult = DialogResult.OK Then
                 SendStatusCode(StatusCodes.SearchByCustomerName)
                 optIndividual.Checked = True
-                Dim strDL As String = FindCustomer(frm.txtFirstName.Text, frm.txtLastName.Text, frm.dtDOB.Value)
-                If strDL <> "" Then
+                Dim strCustNo As String = FindCustomer(frm.txtFirstName.Text, frm.txtLastName.Text, frm.dtDOB.Value)
+                If strCustNo <> "" Then
                     ClearAll(False)
-                    If IssueQuery(strDL) Then
+                    If IssueQuery(strCustNo) Then
                         intFrame += 1
                         SetNewFrame()
                         If chkRegisterOnly.Checked = True Or chkTransfer.Checked = True Then

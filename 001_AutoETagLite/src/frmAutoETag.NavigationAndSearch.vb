@@ -201,7 +201,7 @@ Partial Public Class frmAutoETag
         Dim strCustNo As String = ""
         Cursor = Cursors.AppStarting
         Dim strMsg As String = ""
-        Dim strTemp As String = ""
+        Dim strReply As String = ""
         Try
             strMsg = ""
             ' The request is pipe-delimited KEY=VALUE pairs with a leading and trailing "|", e.g.
@@ -221,12 +221,12 @@ Partial Public Class frmAutoETag
 
             strSending = strMsg
             aet.Timeout = 120000
-            strTemp = aet.wsActionRouter(UserName, Password, "CS", strMsg)
-            strReceiving = strTemp
+            strReply = aet.wsActionRouter(UserName, Password, "CS", strMsg)
+            strReceiving = strReply
             APIDataSet = APIDataSet.Create(strReceiving, "|", "=")
             SendStatusCode(StatusCodes.FindCompany, strSending, strReceiving)
 
-            Dim strArray() As String = Split(strTemp, "|")
+            Dim strArray() As String = Split(strReply, "|")
             Dim ri As New ResultsInfo
             ' A reply with fewer than four "|" fields counts as no match.
             If strArray.Length > 3 Then
@@ -286,7 +286,7 @@ Partial Public Class frmAutoETag
         Catch ex As Exception
             ' The PIN is masked before logging; this only works while strMsg still holds "PIN="
             ' followed by the current strPIN.
-            LogError(Me, ex, Replace(strMsg, "PIN=" & strPIN, "PIN=****"), strTemp, True)
+            LogError(Me, ex, Replace(strMsg, "PIN=" & strPIN, "PIN=****"), strReply, True)
             Cursor = Cursors.Default
             Return ""
         End Try
@@ -301,7 +301,7 @@ Partial Public Class frmAutoETag
         SendStatusCode(StatusCodes.FindCompany)
         Dim strCustNo As String = ""
         Dim strMsg As String = ""
-        Dim strTemp As String = ""
+        Dim strReply As String = ""
         Try
             Dim strDOB As String = ConvertDateREV(DOB)
 
@@ -319,11 +319,11 @@ Partial Public Class frmAutoETag
 
             strSending = strMsg
             aet.Timeout = 120000
-            strTemp = aet.wsActionRouter(UserName, Password, "CS", strMsg)
-            strReceiving = strTemp
+            strReply = aet.wsActionRouter(UserName, Password, "CS", strMsg)
+            strReceiving = strReply
             APIDataSet = APIDataSet.Create(strReceiving, "|", "=")
 
-            Dim strArray() As String = Split(strTemp, "|")
+            Dim strArray() As String = Split(strReply, "|")
             Dim ri As New ResultsInfo
             If strArray.Length > 3 Then
                 If APIDataSet("STATUS_CD").value = "OK" Then
@@ -368,7 +368,7 @@ Partial Public Class frmAutoETag
             Return ""
         Catch ex As Exception
             Cursor = Cursors.Default
-            LogError(Me, ex, Replace(strMsg, "PIN=" & strPIN, "PIN=****"), strTemp, True)
+            LogError(Me, ex, Replace(strMsg, "PIN=" & strPIN, "PIN=****"), strReply, True)
             Return ""
         End Try
     End Function

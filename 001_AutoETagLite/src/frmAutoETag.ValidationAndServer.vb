@@ -24,7 +24,7 @@ Partial Public Class frmAutoETag
                 txtDLNumber.Text = Replace(txtDLSearch.Text, "-", "")
             End If
             Dim ctl As Control
-            Dim strType, strBeginsWtih, strInsuranceCompany As String
+            Dim strType, strBeginsWith, strInsuranceCompany As String
             ' Only direct children of g2 are checked, in collection order, and the first missing
             ' field found is the one reported and focused.
             For Each ctl In Me.g2.Controls
@@ -38,20 +38,20 @@ Partial Public Class frmAutoETag
                     ' Tag of "VIN" reports "The VIN must be entered".
                     If ctl.Tag <> "" Then
                         If ctl.Text = "" Then
-                            strBeginsWtih = ctl.Tag.ToString.Substring(0, 1)
-                            If strBeginsWtih = "+" Then
+                            strBeginsWith = ctl.Tag.ToString.Substring(0, 1)
+                            If strBeginsWith = "+" Then
                                 If optIndividual.Checked Then
                                     MessageBox.Show("The " & ctl.Tag.ToString.Substring(1) & " must be entered before you can continue", "Missing Field", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     ctl.Focus()
                                     Return False
                                 End If
-                            ElseIf strBeginsWtih = "-" Then
+                            ElseIf strBeginsWith = "-" Then
                                 If Not CustomerFound Then
                                     MessageBox.Show("The " & ctl.Tag.ToString.Substring(1) & " must be entered before you can continue", "Missing Field", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     ctl.Focus()
                                     Return False
                                 End If
-                            ElseIf strBeginsWtih = "=" Then
+                            ElseIf strBeginsWith = "=" Then
                                 If Not chkTransfer.Checked Then
                                     strType = cboType.Text
                                     Select Case strType
@@ -76,14 +76,14 @@ Partial Public Class frmAutoETag
                             ' and "=". Any other first character, including "-", makes the field
                             ' always required and shows the whole Tag.
                             If ctl.Visible Then
-                                strBeginsWtih = ctl.Tag.ToString.Substring(0, 1)
-                                If strBeginsWtih = "+" Then
+                                strBeginsWith = ctl.Tag.ToString.Substring(0, 1)
+                                If strBeginsWith = "+" Then
                                     If optIndividual.Checked Then
                                         MessageBox.Show("The " & ctl.Tag.ToString.Substring(1) & " must be entered before you can continue", "Missing Field", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                         ctl.Focus()
                                         Return False
                                     End If
-                                ElseIf strBeginsWtih = "=" Then
+                                ElseIf strBeginsWith = "=" Then
                                     If Not chkTransfer.Checked Then
                                         strType = cboType.Text
                                         Select Case strType
@@ -447,31 +447,31 @@ Partial Public Class frmAutoETag
 
             If dsNewRequests.Tables(0).Rows.Count > 0 Then
 
-                For e As Integer = 0 To dsNewRequests.Tables(0).Rows.Count - 1
+                For i As Integer = 0 To dsNewRequests.Tables(0).Rows.Count - 1
 
                     ' Both joined tables have TransactionNo, so the column is read by its
                     ' table-qualified name.
-                    Dim strTransNo As String = dsNewRequests.Tables(0).Rows(e)("NewRequests.TransactionNo")
-                    Dim intType As Integer = dsNewRequests.Tables(0).Rows(e)("TransactionType")
-                    Dim strDataSend As String = dsNewRequests.Tables(0).Rows(e)("DataSent")
+                    Dim strTransNo As String = dsNewRequests.Tables(0).Rows(i)("NewRequests.TransactionNo")
+                    Dim intType As Integer = dsNewRequests.Tables(0).Rows(i)("TransactionType")
+                    Dim strDataSend As String = dsNewRequests.Tables(0).Rows(i)("DataSent")
                     ' A DBNull DataReceived is sent as an empty text.
-                    Dim objDataReceived As Object = dsNewRequests.Tables(0).Rows(e)("DataReceived").ToString
+                    Dim objDataReceived As Object = dsNewRequests.Tables(0).Rows(i)("DataReceived").ToString
 
-                    If dsNewRequests.Tables(0).Rows(e)("TransactionType") = 0 Then
+                    If dsNewRequests.Tables(0).Rows(i)("TransactionType") = 0 Then
                         intType = 0
                         Select Case WriteServerLogEntry(strTransNo, intType, strDataSend, CStr(objDataReceived))
                             Case True
                                 data.ExecuteNonQuery(data.GetConnectionString, "DELETE FROM NewRequests WHERE TransactionNo = '" & strTransNo.Replace("'", "''") & "'")
                         End Select
                     Else
-                        If dsNewRequests.Tables(0).Rows(e)("TransactionType") = 1 Then
+                        If dsNewRequests.Tables(0).Rows(i)("TransactionType") = 1 Then
                             intType = 1
                             Select Case WriteServerLogEntry(strTransNo, intType, strDataSend, CStr(objDataReceived))
                                 Case True
                                     data.ExecuteNonQuery(data.GetConnectionString, "DELETE FROM NewRequests WHERE TransactionNo = '" & strTransNo.Replace("'", "''") & "'")
                             End Select
                         Else
-                            If dsNewRequests.Tables(0).Rows(e)("TransactionType") = 2 Then
+                            If dsNewRequests.Tables(0).Rows(i)("TransactionType") = 2 Then
                                 intType = 2
                                 Select Case WriteServerLogEntry(strTransNo, intType, strDataSend, CStr(objDataReceived))
                                     Case True

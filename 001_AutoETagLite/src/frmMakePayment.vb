@@ -294,13 +294,13 @@ Public Class frmMakePayment
             End If
             If str <> "" Then
                 str = objEHelper.Decrypt3DES(str)
-                Dim cSelect() As String = str.Split("|"c)
+                Dim sBankInfo() As String = str.Split("|"c)
                 Me.cboPayVia.Text = "Electronic Check"
-                Me.txtBankCheckName.Text = cSelect(0)
-                Me.txtBankRoutingNo.Text = cSelect(1)
-                Me.txtBankAccountNo.Text = cSelect(2)
-                If cSelect.GetUpperBound(0) >= 3 Then
-                    Me.txtEmailTo.Text = cSelect(3)
+                Me.txtBankCheckName.Text = sBankInfo(0)
+                Me.txtBankRoutingNo.Text = sBankInfo(1)
+                Me.txtBankAccountNo.Text = sBankInfo(2)
+                If sBankInfo.GetUpperBound(0) >= 3 Then
+                    Me.txtEmailTo.Text = sBankInfo(3)
                 End If
                 Me.chkSaveBankInfo.Checked = True
             End If

@@ -253,11 +253,11 @@ Module mdlMain
     ''' "" when nothing matches, and double quotes in the argument with rq before it goes into the
     ''' SQL literal.
     ''' </summary>
-    Public Function GetBodyCode(ByVal code As String) As String
+    Public Function GetBodyCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT BodyCode FROM Body WHERE BodyValue = '" + rq(code) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT BodyCode FROM Body WHERE BodyValue = '" + rq(value) + "'")
 
             If ds.Tables(0).Rows.Count > 0 Then
                 ' A NULL in the looked-up column makes CStr throw, which is logged and returns "".
@@ -272,11 +272,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetColorCode(ByVal code As String) As String
+    Public Function GetColorCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT ColorCode FROM Colors WHERE ColorValue = '" + rq(code) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT ColorCode FROM Colors WHERE ColorValue = '" + rq(value) + "'")
 
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
@@ -290,11 +290,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetCountyCode(ByVal code As String) As String
+    Public Function GetCountyCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT CountyCode FROM Counties WHERE CountyValue = '" + rq(code) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT CountyCode FROM Counties WHERE CountyValue = '" + rq(value) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -307,11 +307,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetMakeCode(ByVal code As String) As String
+    Public Function GetMakeCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT MakeCode FROM Makes WHERE MakeValue = '" + rq(code) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT MakeCode FROM Makes WHERE MakeValue = '" + rq(value) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -324,10 +324,10 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetSexCode(ByVal code As String) As String
+    Public Function GetSexCode(ByVal value As String) As String
         Try
             ' Any value other than "M", empty included, maps to "F".
-            If code = "M" Then
+            If value = "M" Then
                 Return "M"
             Else
                 Return "F"
@@ -339,11 +339,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetStateCode(ByVal code As String) As String
+    Public Function GetStateCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT StateCode FROM States WHERE StateValue = '" + rq(code) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT StateCode FROM States WHERE StateValue = '" + rq(value) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -359,9 +359,9 @@ Module mdlMain
     ''' <summary>
     ''' Suffixes have no lookup table and pass through unchanged in both directions.
     ''' </summary>
-    Public Function GetSuffixCode(ByVal code As String) As String
+    Public Function GetSuffixCode(ByVal value As String) As String
         Try
-            Return code
+            Return value
         Catch ex As Exception
             LogError(Nothing, ex, True)
 
@@ -369,11 +369,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetTypeCode(ByVal code As String) As String
+    Public Function GetTypeCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT TypeCode FROM Types WHERE TypeValue = '" + rq(code) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT TypeCode FROM Types WHERE TypeValue = '" + rq(value) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -386,11 +386,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetInsuranceCompanyCode(ByVal code As String) As String
+    Public Function GetInsuranceCompanyCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT InsuranceCode FROM Insurance WHERE InsuranceValue = '" + rq(code) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT InsuranceCode FROM Insurance WHERE InsuranceValue = '" + rq(value) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -402,28 +402,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetInsuranceTypeCode(ByVal code As String) As String
+    Public Function GetInsuranceTypeCode(ByVal value As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT TypeCode FROM InsuranceTypes WHERE TypeValue = '" + rq(code) + "'")
-            If ds.Tables(0).Rows.Count > 0 Then
-                Return CStr(ds.Tables(0).Rows(0).Item(0))
-            Else
-                Return ""
-            End If
-        Catch ex As Exception
-            LogError(Nothing, ex, True)
-
-            Return ""
-        End Try
-    End Function
-
-    Public Function GetBodyValue(ByVal value As String) As String
-        Try
-            Dim ds As DataSet
-
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT BodyValue FROM Body WHERE BodyCode = '" + rq(value) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT TypeCode FROM InsuranceTypes WHERE TypeValue = '" + rq(value) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -436,11 +419,28 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetColorValue(ByVal value As String) As String
+    Public Function GetBodyValue(ByVal code As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT ColorValue FROM Colors WHERE ColorCode = '" + rq(value) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT BodyValue FROM Body WHERE BodyCode = '" + rq(code) + "'")
+            If ds.Tables(0).Rows.Count > 0 Then
+                Return CStr(ds.Tables(0).Rows(0).Item(0))
+            Else
+                Return ""
+            End If
+        Catch ex As Exception
+            LogError(Nothing, ex, True)
+
+            Return ""
+        End Try
+    End Function
+
+    Public Function GetColorValue(ByVal code As String) As String
+        Try
+            Dim ds As DataSet
+
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT ColorValue FROM Colors WHERE ColorCode = '" + rq(code) + "'")
 
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
@@ -454,11 +454,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetCountyValue(ByVal value As String) As String
+    Public Function GetCountyValue(ByVal code As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT CountyValue FROM Counties WHERE CountyCode = '" + rq(value) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT CountyValue FROM Counties WHERE CountyCode = '" + rq(code) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -471,11 +471,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetMakeValue(ByVal value As String) As String
+    Public Function GetMakeValue(ByVal code As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT MakeValue FROM Makes WHERE MakeCode = '" + rq(value) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT MakeValue FROM Makes WHERE MakeCode = '" + rq(code) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -488,10 +488,10 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetSexValue(ByVal value As String) As String
+    Public Function GetSexValue(ByVal code As String) As String
         Try
             ' Any value other than "F", empty included, maps to "M".
-            If value = "F" Then
+            If code = "F" Then
                 Return "F"
             Else
                 Return "M"
@@ -503,11 +503,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetStateValue(ByVal value As String) As String
+    Public Function GetStateValue(ByVal code As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT StateValue FROM States WHERE StateCode = '" + rq(value) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT StateValue FROM States WHERE StateCode = '" + rq(code) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -520,9 +520,9 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetSuffixValue(ByVal value As String) As String
+    Public Function GetSuffixValue(ByVal code As String) As String
         Try
-            Return value
+            Return code
         Catch ex As Exception
             LogError(Nothing, ex, True)
 
@@ -530,11 +530,11 @@ Module mdlMain
         End Try
     End Function
 
-    Public Function GetTypeValue(ByVal value As String) As String
+    Public Function GetTypeValue(ByVal code As String) As String
         Try
             Dim ds As DataSet
 
-            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT TypeValue FROM Types WHERE TypeCode = '" + rq(value) + "'")
+            ds = data.ExecuteDataset(data.GetConnectionString, "SELECT TypeValue FROM Types WHERE TypeCode = '" + rq(code) + "'")
             If ds.Tables(0).Rows.Count > 0 Then
                 Return CStr(ds.Tables(0).Rows(0).Item(0))
             Else
@@ -646,16 +646,16 @@ Module mdlMain
     ''' </summary>
     Public Sub VerifyDatabase()
         Dim ini As New TCINIAccess.TCINIAccess
-        Dim ds As datahelper
+        Dim dh As datahelper
 
-        ds = New datahelper
+        dh = New datahelper
 
-        ds.LoginInfo = GetDataLogin()
+        dh.LoginInfo = GetDataLogin()
         ' This rewrite runs on every call, before the INI file is checked, so it runs even when
         ' there is no schema file. At the first start there is no NewRequests table yet, and its
         ' failure is passed over.
         On Error Resume Next
-        ds.ExecuteNonQuery(ds.GetConnectionString, "UPDATE NewRequests SET TransactionType = 2 WHERE TransactionType = 3")
+        dh.ExecuteNonQuery(dh.GetConnectionString, "UPDATE NewRequests SET TransactionType = 2 WHERE TransactionType = 3")
         On Error GoTo 0
 
         Dim fields As String
@@ -687,7 +687,7 @@ Module mdlMain
         For count = 0 To tables.GetUpperBound(0)
             ' A new table always starts with [UID] AUTOINCREMENT. On an existing table the CREATE
             ' fails, and only the missing fields below get added.
-            CreateTable(ds, tables(count), "[UID] AUTOINCREMENT")
+            CreateTable(dh, tables(count), "[UID] AUTOINCREMENT")
 
             results = ini.ReadINI(inipath, tables(count), "Fields")
             fields = results
@@ -695,7 +695,7 @@ Module mdlMain
             ' parses each spec.
             parts = fields.Split(CChar(";"))
 
-            CreateFields(ds, tables(count), parts)
+            CreateFields(dh, tables(count), parts)
         Next
 
         ' Count defaults to "0", and Val of non-numeric text is 0, so then no commands run.
@@ -707,7 +707,7 @@ Module mdlMain
             results = ini.ReadINI(inipath, "Commands", "Command" & CStr(count))
 
             If results <> "" Then
-                ds.ExecuteNonQuery(ds.GetConnectionString, results)
+                dh.ExecuteNonQuery(dh.GetConnectionString, results)
             End If
         Next
 
@@ -741,47 +741,47 @@ Module mdlMain
         parts = New String() {}
 
         For i = 0 To Fields.GetUpperBound(0)
-            Dim filename As New FieldParts
+            Dim field As New FieldParts
 
             parts = Fields(i).Split(CChar(","))
             ' A '$' after the name marks the field as indexed. Anything after the '$' in that part
             ' is dropped.
             If parts(0).Contains("$") Then
-                filename.Name = parts(0).Substring(0, parts(0).IndexOf("$"))
-                filename.IsIndexed = True
+                field.Name = parts(0).Substring(0, parts(0).IndexOf("$"))
+                field.IsIndexed = True
             Else
-                filename.Name = parts(0)
-                filename.IsIndexed = False
+                field.Name = parts(0)
+                field.IsIndexed = False
             End If
             If parts.GetUpperBound(0) >= 1 Then
                 ' An unknown type word maps to "", and the column is then added with no type name.
-                filename.Type = ConvertToTypeValue(parts(1))
+                field.Type = ConvertToTypeValue(parts(1))
             End If
             If parts.GetUpperBound(0) >= 2 Then
-                filename.Size = CInt(Val(parts(2)))
+                field.Size = CInt(Val(parts(2)))
             End If
             If parts.GetUpperBound(0) >= 3 Then
-                filename.DefaultValue = parts(3)
+                field.DefaultValue = parts(3)
             End If
             ' The size is used only for TEXT. A TEXT spec with no size becomes TEXT(0).
-            Select Case filename.Type
+            Select Case field.Type
                 Case "TEXT"
-                    query = "ALTER TABLE " + TableName + " ADD COLUMN [" + filename.Name + "] " + filename.Type + "(" + CStr(filename.Size) + ")"
+                    query = "ALTER TABLE " + TableName + " ADD COLUMN [" + field.Name + "] " + field.Type + "(" + CStr(field.Size) + ")"
                 Case Else
-                    query = "ALTER TABLE " + TableName + " ADD COLUMN [" + filename.Name + "] " + filename.Type
+                    query = "ALTER TABLE " + TableName + " ADD COLUMN [" + field.Name + "] " + field.Type
             End Select
 
             dh.ExecuteNonQuery(data.GetConnectionString, query)
 
-            If filename.DefaultValue <> "" Then
+            If field.DefaultValue <> "" Then
                 ' The default is placed into the SQL as written, so a text default in the INI must
                 ' carry its own quotes.
-                query = "ALTER TABLE " + TableName + " ALTER COLUMN [" + filename.Name + "] SET DEFAULT " + filename.DefaultValue
+                query = "ALTER TABLE " + TableName + " ALTER COLUMN [" + field.Name + "] SET DEFAULT " + field.DefaultValue
                 dh.ExecuteNonQuery(data.GetConnectionString, query)
             End If
 
-            If filename.IsIndexed Then
-                Call CreateIndex(dh, TableName, filename.Name)
+            If field.IsIndexed Then
+                Call CreateIndex(dh, TableName, field.Name)
             End If
 
             ' Clears the error left by a failed step so it does not carry into the next field.
