@@ -29,7 +29,7 @@ Partial Public Class frmAutoETag
                             Dim objStream As Stream
                             objStream = objWResp.GetResponseStream
                             Dim objB(objWResp.ContentLength) As Byte
-                            Dim size As Integer = Int(objB.Length)
+                            Dim size As Integer = objB.Length
                             Dim offset As Integer = 0
                             Dim bytesRead As Integer
                             Dim chunkSize As Integer = size / 6
@@ -100,7 +100,6 @@ Partial Public Class frmAutoETag
     Private Sub frmAutoETag_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Try
             Debug.Print("Start: " & Now.ToString)
-            Dim temp As Int32 = 0
             g1.BringToFront()
             If Not (IO.Directory.Exists(IO.Path.Combine(ApplicationPath, "Reports"))) Then
                 IO.Directory.CreateDirectory(IO.Path.Combine(ApplicationPath, "Reports"))
@@ -391,9 +390,9 @@ Partial Public Class frmAutoETag
     Private Sub mnuFindCompanyByName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFindCompanyByName.Click
         Try
             If txtVINSearch.Text = "" Then
-                Dim prompt As MsgBoxResult
+                Dim prompt As DialogResult
                 prompt = MessageBox.Show("You must enter a VIN number before searching for a company." & vbCrLf & vbCrLf & "Would you like to enter one now?", "VIN Required", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                If prompt = MsgBoxResult.No Then
+                If prompt = DialogResult.No Then
                     Exit Sub 'Exit without trying to do anything at all; do not pass go, etc.
                 Else
                     Dim strVIN As String = InputBox("Enter VIN number now", "AutoETag Lite")
@@ -436,9 +435,9 @@ Partial Public Class frmAutoETag
     Private Sub mnuFindCustomerByName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFindCustomerByName.Click
         Try
             If txtVINSearch.Text = "" Then
-                Dim prompt As MsgBoxResult
+                Dim prompt As DialogResult
                 prompt = MessageBox.Show("You must enter a VIN number before searching for a customer." & vbCrLf & vbCrLf & "Would you like to enter one now?", "VIN Required", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                If prompt = MsgBoxResult.No Then
+                If prompt = DialogResult.No Then
                     Exit Sub 'Exit without trying to do anything at all; do not pass go, etc.
                 Else
                     Dim strVIN As String = InputBox("Enter VIN number now", "AutoETag Lite")

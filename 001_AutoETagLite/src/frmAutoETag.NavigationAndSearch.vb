@@ -164,10 +164,8 @@ Partial Public Class frmAutoETag
                 ' Asks only while Print is visible and the tag or the registration is still
                 ' unprinted; the default answer is No.
                 If (IsTagPrinted = False Or IsRegistrationPrinted = False) And btnPrint.Visible = True Then
-                    Dim result As MsgBoxResult = MessageBox.Show("Are you sure you wish to finish before printing your tag and registration?", "Confirm Completion", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
-                    ' DialogResult.Yes and MsgBoxResult.Yes share the value 6, so this comparison
-                    ' holds.
-                    If result = MsgBoxResult.Yes Then
+                    Dim result As DialogResult = MessageBox.Show("Are you sure you wish to finish before printing your tag and registration?", "Confirm Completion", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+                    If result = DialogResult.Yes Then
                         Me.Close()
                     End If
                 Else
@@ -176,7 +174,6 @@ Partial Public Class frmAutoETag
 
                 'LocalService Check
                 Dim siService As New localhost.ServiceInfo
-                Dim ds As New DataSet
                 siService = aetws.GetServiceInfoNEW(AcctNo, Pwd)
                 ' A ResultCode of -1 skips the stock check.
                 If siService.ResultCode <> -1 Then
@@ -227,7 +224,6 @@ Partial Public Class frmAutoETag
             SendStatusCode(StatusCodes.FindCompany, strSending, strReceiving)
 
             Dim strArray() As String = Split(strReply, "|")
-            Dim ri As New ResultsInfo
             ' A reply with fewer than four "|" fields counts as no match.
             If strArray.Length > 3 Then
                 If APIDataSet("STATUS_CD").value = "OK" Then
@@ -324,7 +320,6 @@ Partial Public Class frmAutoETag
             APIDataSet = APIDataSet.Create(strReceiving, "|", "=")
 
             Dim strArray() As String = Split(strReply, "|")
-            Dim ri As New ResultsInfo
             If strArray.Length > 3 Then
                 If APIDataSet("STATUS_CD").value = "OK" Then
                     ' More than one row opens the picker, 0 rows reports no match, and exactly one

@@ -284,9 +284,3 @@ Partial Public Class frmAutoETag
     End Sub
 
 End Class
-
-''' <summary>
-''' A row of the search results.
-''' </summary>
-Public Class ResultsInfo
-End Class

@@ -329,7 +329,7 @@ Partial Public Class frmAutoETag
                             aet.Timeout = 300000
 
                             'UPDATE URL in Setup Table
-                            data.ExecuteNonQuery(data.GetConnectionString, "UPDATE Setup SET DURL = '" & CStr(si.DMVURL).Replace("'", "''") & "'")
+                            data.ExecuteNonQuery(data.GetConnectionString, "UPDATE Setup SET DURL = '" & si.DMVURL.Replace("'", "''") & "'")
 
                             ' The order buttons are hidden first and shown again if any one of the
                             ' three counts is low.
@@ -434,13 +434,7 @@ Partial Public Class frmAutoETag
 
         Try
 
-            Dim intSuccess As Integer = 0
-            Dim intFailure As Integer = 0
-            Dim strError As String
-            Dim intResult As Integer = 0
             Dim dsNewRequests As New DataSet
-
-            strError = ""
 
             'Check if there is any outstanding transactions prior to moving on
             dsNewRequests = data.ExecuteDataset(data.GetConnectionString, "SELECT * FROM NewRequests INNER JOIN RawData ON NewRequests.TransactionNo = RawData.TransactionNo")
@@ -453,27 +447,27 @@ Partial Public Class frmAutoETag
                     ' table-qualified name.
                     Dim strTransNo As String = dsNewRequests.Tables(0).Rows(i)("NewRequests.TransactionNo")
                     Dim intType As Integer = dsNewRequests.Tables(0).Rows(i)("TransactionType")
-                    Dim strDataSend As String = dsNewRequests.Tables(0).Rows(i)("DataSent")
+                    Dim strDataSent As String = dsNewRequests.Tables(0).Rows(i)("DataSent")
                     ' A DBNull DataReceived is sent as an empty text.
-                    Dim objDataReceived As Object = dsNewRequests.Tables(0).Rows(i)("DataReceived").ToString
+                    Dim strDataReceived As String = dsNewRequests.Tables(0).Rows(i)("DataReceived").ToString
 
                     If dsNewRequests.Tables(0).Rows(i)("TransactionType") = 0 Then
                         intType = 0
-                        Select Case WriteServerLogEntry(strTransNo, intType, strDataSend, CStr(objDataReceived))
+                        Select Case WriteServerLogEntry(strTransNo, intType, strDataSent, strDataReceived)
                             Case True
                                 data.ExecuteNonQuery(data.GetConnectionString, "DELETE FROM NewRequests WHERE TransactionNo = '" & strTransNo.Replace("'", "''") & "'")
                         End Select
                     Else
                         If dsNewRequests.Tables(0).Rows(i)("TransactionType") = 1 Then
                             intType = 1
-                            Select Case WriteServerLogEntry(strTransNo, intType, strDataSend, CStr(objDataReceived))
+                            Select Case WriteServerLogEntry(strTransNo, intType, strDataSent, strDataReceived)
                                 Case True
                                     data.ExecuteNonQuery(data.GetConnectionString, "DELETE FROM NewRequests WHERE TransactionNo = '" & strTransNo.Replace("'", "''") & "'")
                             End Select
                         Else
                             If dsNewRequests.Tables(0).Rows(i)("TransactionType") = 2 Then
                                 intType = 2
-                                Select Case WriteServerLogEntry(strTransNo, intType, strDataSend, CStr(objDataReceived))
+                                Select Case WriteServerLogEntry(strTransNo, intType, strDataSent, strDataReceived)
                                     Case True
                                         data.ExecuteNonQuery(data.GetConnectionString, "DELETE FROM NewRequests WHERE TransactionNo = '" & strTransNo.Replace("'", "''") & "'")
                                 End Select

@@ -36,11 +36,9 @@ Public Class frmMakePayment
     Private Sub ResetLabel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNewCCCardType.Leave, txtNewCCName.Leave, txtNewCCZip.Leave, txtNewCCExpireDate.Leave, txtNewCCCode.LocationChanged, txtNewCCCity.Leave, txtNewCCState.Leave, txtNewCCAddress.Leave
         Try
             Dim crl As Control
-            Dim crlsText As String
             For Each crl In Me.grpCreditCard.Controls()
                 If TypeOf crl Is Label Then
                     If (Not (IsNothing(sender.Tag))) Then
-                        crlsText = crl.Name.ToString
                         If (crl.Name.ToString = sender.tag.ToString) Then
                             crl.ForeColor = Drawing.SystemColors.ControlText
                             Exit For
@@ -459,7 +457,6 @@ Public Class frmMakePayment
                     CheckData.EmailAddress = Me.txtEmailTo.Text
                     PayMeth = PaymentMethods.Check
                 End If
-                Dim encHelp As New TCSecurity.TCSecurityHelper
                 Dim payType As BelleRio.PaymentTypes = BelleRio.PaymentTypes.TagsAndLiens
                 Dim PaymentDesc As String = ""
                 Select Case Me.cboPaymentFor.Text
@@ -509,7 +506,6 @@ Public Class frmMakePayment
                         strVal(1) = Me.cboPayVia.Text
                         strVal(2) = IIf(IsNothing(pf.Overview_AuthCode), "N/A", pf.Overview_AuthCode)
                         strVal(3) = IIf(IsNothing(pf.CurrentTotals_Total), "N/A", pf.CurrentTotals_Total)
-                        Dim strServiceDetail As String = Me.cboPaymentFor.Text
                         strVal(4) = (0.0).ToString("C2")
                         strVal(5) = PaymentDesc
                         strVal(6) = Today()

@@ -118,11 +118,10 @@ Public Class frmPlates
                 Sending = ""
                 Receiving = ""
 
-                Dim ret As MsgBoxResult
+                Dim ret As DialogResult
                 ret = MessageBox.Show("Are you SURE you wish to " & DlrActionCd & " this tag?", DlrActionCd & " Tag?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
-                ' MessageBox.Show returns a DialogResult. DialogResult.No and MsgBoxResult.No
-                ' share the value 7, so this comparison works. The default button is No.
-                If ret = MsgBoxResult.No Then Exit Sub
+                ' The default button is No.
+                If ret = DialogResult.No Then Exit Sub
 
                 Dim strToken As String = ""
                 ' The token is pipe-delimited KEY=VALUE pairs and ends with a closing "|". Field
@@ -220,9 +219,9 @@ Public Class frmPlates
                 ds = data.ExecuteDataset(data.GetConnectionString(), SQL)
                 If ds.Tables(0).Rows.Count > 0 Then
                     If ds.Tables(0).Rows(0).Item("StatusString") = "TS" Then
-                        Dim ret As MsgBoxResult
+                        Dim ret As DialogResult
                         ret = MessageBox.Show("This is the current test deal." & vbNewLine & "Would you like to delete it now?", "Remove Test Deal", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
-                        If ret = MsgBoxResult.No Then Exit Sub
+                        If ret = DialogResult.No Then Exit Sub
                         data.ExecuteNonQuery(data.GetConnectionString(), "DELETE FROM Results WHERE TransactionID = '" & Replace(lv1.SelectedItems.Item(0).SubItems.Item(11).Text, "'", "''") & "'")
                         lv1.SelectedItems.Item(0).Remove()
                     End If

@@ -558,9 +558,9 @@ Module mdlMain
             Dim dy As String
 
             If value <> "" Then
-                yr = CStr(value).Substring(0, 4)
-                mo = CStr(value).Substring(4, 2)
-                dy = CStr(value).Substring(6, 2)
+                yr = value.Substring(0, 4)
+                mo = value.Substring(4, 2)
+                dy = value.Substring(6, 2)
 
                 ' CDate reads the rebuilt month/day/year text using the current culture. The Date
                 ' is then turned back into a string by the implicit conversion, so the output
@@ -658,12 +658,10 @@ Module mdlMain
         dh.ExecuteNonQuery(dh.GetConnectionString, "UPDATE NewRequests SET TransactionType = 2 WHERE TransactionType = 3")
         On Error GoTo 0
 
-        Dim fields As String
         Dim parts() As String
         Dim tables() As String
         Dim inipath As String
         Dim results As String = ""
-        Dim i As Integer
         Dim count As Integer
 
         tables = New String() {}
@@ -690,10 +688,9 @@ Module mdlMain
             CreateTable(dh, tables(count), "[UID] AUTOINCREMENT")
 
             results = ini.ReadINI(inipath, tables(count), "Fields")
-            fields = results
             ' Each table section has a Fields value of field specs separated by ';'. CreateFields
             ' parses each spec.
-            parts = fields.Split(CChar(";"))
+            parts = results.Split(CChar(";"))
 
             CreateFields(dh, tables(count), parts)
         Next
@@ -851,7 +848,6 @@ Module mdlMain
 
             Dim pd As New PrintDialog
             Dim reportlocation As String
-            Dim layout As TCPrint.TCPrintHelper.PaperLayout
             Dim report As TCPrint.TCPrintHelper
 
             ' Printing happens only when Preview is False and the dialog returns OK, so inside
@@ -863,13 +859,11 @@ Module mdlMain
                 ' folder, not from Reports.
                 reportlocation = ApplicationPath
 
-                layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
-
                 report = New TCPrint.TCPrintHelper
                 report.IgnoreDoNotPrint = True
                 report.Preview = Preview
                 report.Copies = Copies
-                report.Layout = layout
+                report.Layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
                 report.PrintDetails = True
                 report.OverrideExistingSelectionFormula = True
                 ' Limits the report to the Results row for this transaction. The ID is placed
@@ -912,20 +906,17 @@ Module mdlMain
 
             Dim pd As New PrintDialog
             Dim reportlocation As String
-            Dim layout As TCPrint.TCPrintHelper.PaperLayout
 
             If Preview = False AndAlso pd.ShowDialog = DialogResult.OK Then
                 tcpprinter.PrinterName = pd.PrinterSettings.PrinterName
                 reportlocation = IO.Path.Combine(ApplicationPath, "Reports\")
                 reportlocation = ApplicationPath
 
-                layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
-
                 report = New TCPrint.TCPrintHelper
                 report.IgnoreDoNotPrint = True
                 report.Preview = Preview
                 report.Copies = Copies
-                report.Layout = layout
+                report.Layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
                 report.PrintDetails = True
                 report.SelectionFormula = "{Results.TransactionID} = '" + TransactionID + "'"
 
@@ -944,7 +935,6 @@ Module mdlMain
 
 #Region " PrintRegistration "
     Public Sub PrintRegistration(ByVal TransactionID As String, ByVal Copies As Integer, ByVal Preview As Boolean)
-        Dim i As Integer = 1
         Try
             If Preview Then
                 SendStatusCode(StatusCodes.PreviewPaperwork)
@@ -967,20 +957,17 @@ Module mdlMain
 
             Dim pd As New PrintDialog
             Dim reportlocation As String
-            Dim layout As TCPrint.TCPrintHelper.PaperLayout
 
             If Preview = False AndAlso pd.ShowDialog = DialogResult.OK Then
                 tcpprinter.PrinterName = pd.PrinterSettings.PrinterName
                 reportlocation = IO.Path.Combine(ApplicationPath, "Reports\")
                 reportlocation = ApplicationPath
 
-                layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
-
                 report = New TCPrint.TCPrintHelper
                 report.IgnoreDoNotPrint = True
                 report.Preview = Preview
                 report.Copies = Copies
-                report.Layout = layout
+                report.Layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
                 report.PrintDetails = True
                 report.OverrideExistingSelectionFormula = True
                 report.SelectionFormula = "{Results.TransactionID} = '" + TransactionID + "'"
@@ -1019,20 +1006,17 @@ Module mdlMain
 
             Dim pd As New PrintDialog
             Dim reportlocation As String
-            Dim layout As TCPrint.TCPrintHelper.PaperLayout
 
             If pd.ShowDialog = DialogResult.OK Then
                 tcpprinter.PrinterName = pd.PrinterSettings.PrinterName
                 reportlocation = IO.Path.Combine(ApplicationPath, "Reports\")
                 reportlocation = ApplicationPath
 
-                layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
-
                 report = New TCPrint.TCPrintHelper
                 report.IgnoreDoNotPrint = True
                 report.Preview = False
                 report.Copies = 1
-                report.Layout = layout
+                report.Layout = TCPrint.TCPrintHelper.PaperLayout.Portrait
                 report.PrintDetails = True
                 report.SelectionFormula = ""
                 report.ReportLoginInfo = tcpreportinfo
@@ -1149,8 +1133,6 @@ Module mdlMain
 
             'create log file
             Try
-                Dim message As String = ""
-
                 ' CommonDataPath must already exist. This module never creates it, and a missing
                 ' folder just skips the local file.
                 Dim w As IO.StreamWriter = IO.File.AppendText(IO.Path.Combine(CommonDataPath, "errlog.txt"))
@@ -1220,8 +1202,6 @@ Module mdlMain
     Public Sub WriteLogEntry(ByVal strString As String)
         Dim stream As IO.StreamWriter = Nothing
         Try
-            Dim strDone As String = ""
-
             stream = IO.File.AppendText(IO.Path.Combine(CommonDataPath, "taglog.txt"))
 
             stream.WriteLine("[" + CStr(Today) + " " + CStr(TimeOfDay) + "] " + strString)
@@ -1240,13 +1220,11 @@ Module mdlMain
             Dim ds As New System.Data.DataSet
             Dim serverURL As String
             Dim AccountID As String
-            Dim Message As String = ""
             Dim CustomerName As String = ""
             Dim address As String = ""
             Dim result As New localhost.EntryInfo
 
             Dim relationalexpirationdate As String = ""
-            Dim pattern As String = ""
             Dim dt As Date
             Dim newdt As String = ""
 
@@ -1439,7 +1417,7 @@ Module mdlMain
     ''' </summary>
     Public Sub SendStatusCode(ByVal StatusCode As StatusCodes, ByVal strSending As String, ByVal strReceiving As String)
         Try
-            If Not WorkingOffline And True Then
+            If Not WorkingOffline Then
                 Dim ds As New DataSet
                 Dim serverURL As String
                 Dim UserName As String
@@ -1605,19 +1583,11 @@ Module mdlMain
             oDirectorySecurity.AddAccessRule(oFileSystemAccessRule)
             oDirectoryInfo.SetAccessControl(oDirectorySecurity)
 
-            Dim FileShortInfo As IO.DirectoryInfo
-            Dim oFileSystemInfo As IO.FileSystemInfo
-            Dim aeDirs As IO.FileInfo()
             Dim oFileInfo As IO.FileInfo
-            Dim ofi As IO.FileInfo
 
-            FileShortInfo = New IO.DirectoryInfo(Directory)
-            aeDirs = FileShortInfo.GetFiles()
-
-            For Each oFileInfo In aeDirs
-                ofi = New IO.FileInfo(oFileInfo.FullName)
+            For Each oFileInfo In oDirectoryInfo.GetFiles()
                 oFileSecurity.AddAccessRule(oFileSystemAccessRule)
-                ofi.SetAccessControl(oFileSecurity)
+                oFileInfo.SetAccessControl(oFileSecurity)
             Next
 
         Catch ex As Exception
@@ -1662,7 +1632,6 @@ Module mdlMain
     Public Function PrintDSReceipt(ByVal p1 As String(), ByVal v1 As String()) As Boolean
         Try
             Dim tcploginfo As New TCPrint.TCPrintHelper.LoginInfo 'the one to login to the database
-            Dim tcpprinterinfo As TCPrint.TCPrintHelper.PrinterInfo 'the one to set the printer
 
             tcploginfo = GetReportDataLogin()
 

@@ -801,7 +801,6 @@ Public Class TCPrintHelper
             Dim blnNoDetails As Boolean = False
             Dim i As Integer = 0
             Dim id As Integer = 0
-            Dim MaxSort As Integer = 0
             Dim FoundSortField As Boolean = True
             Dim MaxSortFields As Int32 = 0
 
@@ -1160,7 +1159,7 @@ Public Class TCPrintHelper
                     ' Convert.ToInt32 rounds the elapsed milliseconds to the nearest whole
                     ' number, with halves going to the even neighbour. For example, 1234.6 ms
                     ' is logged as 1235.
-                    Dim milli As Object = Convert.ToInt32(elapsedtime.TotalMilliseconds)
+                    Dim milli As Integer = Convert.ToInt32(elapsedtime.TotalMilliseconds)
                     If errorMessage = "" Then
                         swr.WriteLine("" & Now & "" & vbTab & milli & " " & vbTab & str)
                     Else
