@@ -127,7 +127,7 @@ Partial Public Class frmAutoETag
             txtCustomerNumber.Text = ""
             txtTagNo.Text = ""
             txtDLNumber.Text = ""
-            intTagType = 0
+            intTagType = PlateType.Regular
             txtFirst.Text = ""
             txtMiddle.Text = ""
             txtLast.Text = ""

@@ -120,9 +120,9 @@ Partial Public Class frmAutoETag
             PopulateDropDown()
             If preVIN <> "" Then
                 Select Case preType
-                    Case 0
+                    Case TagTypes.PrintOnDemand
                         chkRegisterOnly.Checked = False
-                    Case 1
+                    Case TagTypes.RegisterOnly
                         chkRegisterOnly.Checked = TestWriteAccess()
                 End Select
                 If preST = "FL" Then

@@ -8,7 +8,7 @@ Public Class frmPlates
             '-------------------------------------------
             'if the user presses ESC then close this form
             '-------------------------------------------
-            If Asc(e.KeyChar) = 27 Then Me.Close()
+            If Asc(e.KeyChar) = Keys.Escape Then Me.Close()
 
         Catch ex As Exception
             LogError(Me, ex, True)
