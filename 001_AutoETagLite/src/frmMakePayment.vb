@@ -568,7 +568,6 @@ Public Class frmMakePayment
     End Sub
 
     Private Sub cboMonth_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMonth.SelectedValueChanged
-        'on frmMakePayment
         Try
             If (Me.cboYear.Text.Length > 0) Then
                 Me.txtNewCCExpireDate.Text = Me.cboMonth.Text & "/" & Me.cboYear.Text.Substring(2)
@@ -579,7 +578,6 @@ Public Class frmMakePayment
     End Sub
 
     Private Sub cboYear_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboYear.SelectedIndexChanged
-        'on frmMakePayment
         Try
             If (Me.cboYear.Text.Length > 0) Then
                 Me.txtNewCCExpireDate.Text = Me.cboMonth.Text & "/" & Me.cboYear.Text.Substring(2)
@@ -590,13 +588,11 @@ Public Class frmMakePayment
     End Sub
 
     Private Sub cboPaymentFor_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPaymentFor.SelectedIndexChanged
-        'on frmMakePayment
         Me.RefreshDetails(True)
     End Sub
 
 
     Private Sub txtPayAmount_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        'on frmMakePayment
         bInternal = True
         sender.Text = Unformat(sender.Text)
         sender.SelectionStart = 0
@@ -605,19 +601,16 @@ Public Class frmMakePayment
     End Sub
 
     Private Sub txtPayAmount_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        'on frmMakePayment
 
         bInternal = True
     End Sub
 
     Private Sub txtPayAmount_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        'on frmMakePayment
 
         bInternal = False
     End Sub
 
     Private Sub cboNewCCCardType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNewCCCardType.SelectedIndexChanged
-        'on frmMakePayment
         Select Case Me.cboNewCCCardType.Text
             Case "American Express"
                 Me.txtNewCCNumber.Mask = "0000-000000-00000"
